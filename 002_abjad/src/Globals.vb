@@ -1,0 +1,3 @@
+Friend Module Globals
+    Friend Sheet1 As Sheet1
+End Module
