@@ -10,10 +10,8 @@ Imports Microsoft.Office.Interop
 Public NotInheritable Class ThisWorkbook
     Inherits Global.Microsoft.Office.Tools.Excel.WorkbookBase
 
-    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Friend WithEvents ActionsPane As Global.Microsoft.Office.Tools.ActionsPane
 
-    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Friend WithEvents ThisApplication As Global.Microsoft.Office.Interop.Excel.Application
 
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never), _
