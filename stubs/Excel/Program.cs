@@ -9,7 +9,7 @@ using System.Text;
 using Microsoft.Office.Interop.Excel;
 using Microsoft.VisualStudio.Tools.Applications.Runtime;
 
-namespace Excel
+namespace ExcelHost
 {
     public static class Program
     {
@@ -99,8 +99,9 @@ namespace Excel
                     if (cell.Value.Value != null)
                         Console.WriteLine(address + " = " + Convert.ToString(cell.Value.Value, CultureInfo.InvariantCulture));
                     Comment note = cell.Value.Comment;
+                    string formats = note?.Shape.ToString();
                     if (note != null)
-                        Console.WriteLine((address + " note " + note.Shape.AutoShapeType + ": " + note.Text() + " " + note.Shape).TrimEnd());
+                        Console.WriteLine(address + " note " + note.Shape.AutoShapeType + ": " + note.Text() + (formats == "" ? "" : " [" + formats + "]"));
                 }
             }
         }
