@@ -10,6 +10,17 @@ namespace LinkedListTest2 {
     [global::System.Security.Permissions.PermissionSetAttribute(global::System.Security.Permissions.SecurityAction.Demand, Name="FullTrust")]
         public sealed partial class ThisWorkbook : Microsoft.Office.Tools.Excel.WorkbookBase {
         
+        private Microsoft.Office.Tools.ActionsPane _ActionsPane;
+        
+        private Microsoft.Office.Interop.Excel.Application _ThisApplication;
+        
+        [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Never)]
+        [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+        public ThisWorkbook(global::Microsoft.Office.Tools.Excel.Factory factory, global::System.IServiceProvider serviceProvider) : 
+                base(factory, serviceProvider, "ThisWorkbook", "ThisWorkbook") {
+            Globals.Factory = factory;
+        }
+        
         internal Microsoft.Office.Tools.ActionsPane ActionsPane {
             [global::System.Diagnostics.DebuggerNonUserCode()]
             get {

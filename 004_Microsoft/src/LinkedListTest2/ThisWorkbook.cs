@@ -163,6 +163,21 @@ namespace LinkedListTest2
         {
         }
 
+        #region VSTO Designer generated code
+
+        /// <summary>
+        /// The designer's wiring, run by the runtime before initialization. The embedded AfterSave
+        /// delegate is handed on to the host's event through its Invoke method.
+        /// </summary>
+        private void InternalStartup()
+        {
+            this.Startup += new System.EventHandler(ThisWorkbook_StartupEvent);
+            this.Shutdown += new System.EventHandler(ThisWorkbook_ShutdownEvent);
+            this.AfterSave += new Excel.WorkbookEvents_AfterSaveEventHandler(ThisWorkbook_AfterSave).Invoke;
+        }
+
+        #endregion
+
         [System.Diagnostics.DebuggerStepThrough]
         private void ThisWorkbook_ShutdownEvent(object sender, System.EventArgs e)
         {
