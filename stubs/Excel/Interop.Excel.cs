@@ -123,11 +123,10 @@ namespace Microsoft.Office.Interop.Excel
             this.sheet = sheet; Row = row; Column = column; RowCount = rows; ColumnCount = columns;
             sheet.Track(this);
         }
-        public int Row { get; internal set; }
-        public int Column { get; }
+        internal int Row { get; set; }
+        internal int Column { get; }
         internal int RowCount { get; }
         internal int ColumnCount { get; }
-        public Worksheet Worksheet => sheet;
 
         [DispId(1388)]
         public object Value2
@@ -171,7 +170,6 @@ namespace Microsoft.Office.Interop.Excel
         }
 
         public double ColumnWidth => sheet.ColumnWidths.TryGetValue(Column, out double width) ? width : 8.43;
-        public double RowHeight => sheet.RowHeights.TryGetValue(Row, out double height) ? height : 15;
 
         public Comment AddComment(object Text)
         {
