@@ -213,14 +213,17 @@ namespace Microsoft.Office.Interop.Excel
         public LineFormat Line { get; } = new LineFormat();
         public TextFrame TextFrame { get; } = new TextFrame();
 
-        public override string ToString() => string.Join(" ", new[]
+        public override string ToString()
         {
-            Format("Height", Height), Format("Width", Width), Format("Fill", Fill.ForeColor.RGB),
-            Format("Font", TextFrame.Characters().Font.Name), Format("Size", TextFrame.Characters().Font.Size),
-            Format("ColorIndex", TextFrame.Characters().Font.ColorIndex),
-            Format("Margins", TextFrame.MarginLeft == null ? null : string.Join(",", new[] { TextFrame.MarginLeft, TextFrame.MarginTop, TextFrame.MarginRight, TextFrame.MarginBottom })),
-            Format("Line", Line.ForeColor.RGB), Format("Weight", Line.Weight), Format("Dash", Line.DashStyle),
-        }.Where(f => f != null));
+            Font font = TextFrame.Characters().Font;
+            return string.Join(" ", new[]
+            {
+                Format("Height", Height), Format("Width", Width), Format("Fill", Fill.ForeColor.RGB),
+                Format("Font", font.Name), Format("Size", font.Size), Format("ColorIndex", font.ColorIndex),
+                Format("Margins", TextFrame.MarginLeft == null ? null : string.Join(",", new[] { TextFrame.MarginLeft, TextFrame.MarginTop, TextFrame.MarginRight, TextFrame.MarginBottom })),
+                Format("Line", Line.ForeColor.RGB), Format("Weight", Line.Weight), Format("Dash", Line.DashStyle),
+            }.Where(f => f != null));
+        }
 
         private static string Format(string name, object value) => value == null ? null : name + "=" + Convert.ToString(value, CultureInfo.InvariantCulture);
     }

@@ -64,9 +64,10 @@ namespace ExcelHost
             {
                 string[] parts = action.Split(new[] { ':' }, 2);
                 object[] arguments = parts.Length == 1 ? new object[0] : new object[] { Reference(workbook, parts[1]) };
-                var item = customization.HostItems.FirstOrDefault(h => h.GetType().GetMethod(parts[0]) != null)
-                    ?? throw new MissingMethodException("No public method " + parts[0]);
-                item.GetType().GetMethod(parts[0]).Invoke(item, arguments);
+                var target = customization.HostItems.Select(item => (item, method: item.GetType().GetMethod(parts[0])))
+                    .FirstOrDefault(t => t.method != null);
+                if (target.method == null) throw new MissingMethodException("No public method " + parts[0]);
+                target.method.Invoke(target.item, arguments);
             }
         }
 
@@ -99,9 +100,9 @@ namespace ExcelHost
                     if (cell.Value.Value != null)
                         Console.WriteLine(address + " = " + Convert.ToString(cell.Value.Value, CultureInfo.InvariantCulture));
                     Comment note = cell.Value.Comment;
-                    string formats = note?.Shape.ToString();
-                    if (note != null)
-                        Console.WriteLine(address + " note " + note.Shape.AutoShapeType + ": " + note.Text() + (formats == "" ? "" : " [" + formats + "]"));
+                    if (note == null) continue;
+                    string formats = note.Shape.ToString();
+                    Console.WriteLine(address + " note " + note.Shape.AutoShapeType + ": " + note.Text() + (formats == "" ? "" : " [" + formats + "]"));
                 }
             }
         }
