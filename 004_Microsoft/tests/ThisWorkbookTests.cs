@@ -78,4 +78,22 @@ public class ThisWorkbookTests
         excel.ActiveWorkbook.Save();
         Assert.Equal(new[] { "3 Ali Rad", "5 Sara Ahmadi" }, Sheet2Rows());
     }
+
+    [Fact]
+    public void AnEmptySheet2TakesSheet1sRowsFromRow2()
+    {
+        Fill("Sheet1", 5.0, "Sara", "Ahmadi", 7.0, "Reza", "Karimi");
+        Open();
+        excel.ActiveWorkbook.Save();
+        Assert.Equal(new[] { "5 Sara Ahmadi", "7 Reza Karimi" }, Sheet2Rows());
+    }
+
+    [Fact]
+    public void AnEmptySheet1LeavesSheet2AsItWas()
+    {
+        Fill("Sheet2", 3.0, "Ali", "Rad");
+        Open();
+        excel.ActiveWorkbook.Save();
+        Assert.Equal(new[] { "3 Ali Rad" }, Sheet2Rows());
+    }
 }

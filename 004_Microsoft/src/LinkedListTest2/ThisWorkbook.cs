@@ -81,10 +81,14 @@ namespace LinkedListTest2
         private void insertItems()
         {
             LinkedListNode<Person> Person1 = GlobalVars.PersonsLinkedList1.First;
-            do
+            while (Person1 != null)
             {
                 LinkedListNode<Person> node = GlobalVars.PersonsLinkedList2.First;
                 Person person1 = Person1.Value;
+                // An empty sheet 2 gets its first data row as a node with person1's ID, which the
+                // update below fills.
+                if (node == null)
+                    node = GlobalVars.PersonsLinkedList2.AddFirst(new Person { ID = person1.ID, IdRange = Globals.Sheet2.Range["A2"], NameRane = Globals.Sheet2.Range["B2"], LastNameRane = Globals.Sheet2.Range["C2"] });
                 Person person2 = node.Value;
                 if (person1.ID < person2.ID)
                     addBefore(person1, node);
@@ -111,7 +115,7 @@ namespace LinkedListTest2
                         addBefore(person1, node);
                 }
                 Person1 = Person1.Next;
-            } while (Person1 != null) ;
+            }
         }
 
         private void addBefore(Person Person1, LinkedListNode<Person> node)
