@@ -262,10 +262,10 @@ Public NotInheritable Class ThisWorkbook
         ' to be a worksheet, not a chart sheet.
         Ws = Wb.Sheets(1)
 
-        ' 0 To 93 is inclusive: 94 cells, B1 through B94. None of them may already hold a note, or
-        ' AddComment fails.
+        ' 0 To 93 is inclusive: 94 cells, B1 through B94. AddComment fails on a cell that already
+        ' holds a note, so a note kept from an earlier open is left in place.
         For i = 0 To 93
-            Ws.Range("B1").Offset(i, 0).AddComment("Comment")
+            If Ws.Range("B1").Offset(i, 0).Comment Is Nothing Then Ws.Range("B1").Offset(i, 0).AddComment("Comment")
         Next
 
         ' Every Offset(n, 0) below is taken from B1, so offset n is row n + 1. For example,

@@ -20,6 +20,13 @@ Public Class ThisWorkbookTests
     End Sub
 
     <Fact>
+    Public Sub OpeningTheSavedWorkbookAgainKeepsItsNotes()
+        excel.ActiveWorkbook.Save()
+        Customization.Load(excel.ActiveWorkbook, GetType(Global.Comment.ThisWorkbook).Assembly)
+        Assert.Equal("msoShapeQuadArrow", sheet.Range("B93").Value2)
+    End Sub
+
+    <Fact>
     Public Sub Comment1AddsAStarNoteAndRewritesItsText()
         workbook.Comment1()
         Assert.Equal(MsoAutoShapeType.msoShape16pointStar, sheet.Range("D3").Comment.Shape.AutoShapeType)
