@@ -118,19 +118,23 @@ Partial Public NotInheritable Class Sheet1
         ' The loop stops at the first blank or whitespace-only entry in column A, because a
         ' trimmed empty string equals Nothing in a VB string comparison. Rows below a gap are left
         ' untouched.
-        While Trim(idRange.Value2) <> Nothing
-            ' Column B gets the kabir total, column C the saghir total and column D the vasit
-            ' total, all stored as text.
-            textRange.Value2 = getAbjadCode(idRange.Value2, abjadType.kabir).ToString()
-            saghirRange.Value2 = getAbjadCode(idRange.Value2, abjadType.saghir).ToString()
-            vasitRange.Value2 = getAbjadCode(idRange.Value2, abjadType.vasit).ToString()
-            idRange = idRange.Offset(1, 0)
-            textRange = textRange.Offset(1, 0)
-            saghirRange = saghirRange.Offset(1, 0)
-            vasitRange = vasitRange.Offset(1, 0)
-        End While
-        ' Events must be turned back on here, or later edits will never reach this handler.
-        Me.Application.EnableEvents = True
+        Try
+            While Trim(idRange.Value2) <> Nothing
+                ' Column B gets the kabir total, column C the saghir total and column D the vasit
+                ' total, all stored as text.
+                textRange.Value2 = getAbjadCode(idRange.Value2, abjadType.kabir).ToString()
+                saghirRange.Value2 = getAbjadCode(idRange.Value2, abjadType.saghir).ToString()
+                vasitRange.Value2 = getAbjadCode(idRange.Value2, abjadType.vasit).ToString()
+                idRange = idRange.Offset(1, 0)
+                textRange = textRange.Offset(1, 0)
+                saghirRange = saghirRange.Offset(1, 0)
+                vasitRange = vasitRange.Offset(1, 0)
+            End While
+        Finally
+            ' Events are turned back on even when a row fails, or later edits would never reach
+            ' this handler.
+            Me.Application.EnableEvents = True
+        End Try
     End Sub
 
 End Class
