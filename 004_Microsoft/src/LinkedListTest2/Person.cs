@@ -8,7 +8,7 @@ namespace LinkedListTest2
     {
         public ulong ID { get; set; }
         public Range IdRange { get; set; }
-        public Range NameRane { get; set; }
-        public Range LastNameRane { get; set; }
+        public Range NameRange { get; set; }
+        public Range LastNameRange { get; set; }
     }
 }

@@ -43,8 +43,8 @@ namespace LinkedListTest2
                     LinkedListNode<Person> node=new LinkedListNode<Person>(new Person());
                     node.Value.ID = Convert.ToUInt64(idRange.Value2);
                     node.Value.IdRange=idRange;
-                    node.Value.NameRane=nameRange;
-                    node.Value.LastNameRane=lastNameRange;
+                    node.Value.NameRange=nameRange;
+                    node.Value.LastNameRange=lastNameRange;
                     GlobalVars.PersonsLinkedList1.AddLast(node);
                     // All three ranges advance together, so a node's ID, name and last name always
                     // refer to the same row.
@@ -63,8 +63,8 @@ namespace LinkedListTest2
                     LinkedListNode<Person> node = new LinkedListNode<Person>(new Person());
                     node.Value.ID = Convert.ToUInt64(idRange.Value2);
                     node.Value.IdRange = idRange;
-                    node.Value.NameRane = nameRange;
-                    node.Value.LastNameRane = lastNameRange;
+                    node.Value.NameRange = nameRange;
+                    node.Value.LastNameRange = lastNameRange;
                     GlobalVars.PersonsLinkedList2.AddLast(node);
                     idRange = idRange.get_Offset(1, 0);
                     nameRange = nameRange.get_Offset(1, 0);
@@ -88,7 +88,7 @@ namespace LinkedListTest2
                 // An empty sheet 2 gets its first data row as a node with person1's ID, which the
                 // update below fills.
                 if (node == null)
-                    node = GlobalVars.PersonsLinkedList2.AddFirst(new Person { ID = person1.ID, IdRange = Globals.Sheet2.Range["A2"], NameRane = Globals.Sheet2.Range["B2"], LastNameRane = Globals.Sheet2.Range["C2"] });
+                    node = GlobalVars.PersonsLinkedList2.AddFirst(new Person { ID = person1.ID, IdRange = Globals.Sheet2.Range["A2"], NameRange = Globals.Sheet2.Range["B2"], LastNameRange = Globals.Sheet2.Range["C2"] });
                 Person person2 = node.Value;
                 if (person1.ID < person2.ID)
                     addBefore(person1, node);
@@ -126,16 +126,16 @@ namespace LinkedListTest2
             Person person = new Person();
             person.ID = Person1.ID;
             person.IdRange = node.Value.IdRange.get_Offset(-1, 0);
-            person.NameRane = node.Value.NameRane.get_Offset(-1, 0);
-            person.LastNameRane = node.Value.LastNameRane.get_Offset(-1, 0);
+            person.NameRange = node.Value.NameRange.get_Offset(-1, 0);
+            person.LastNameRange = node.Value.LastNameRange.get_Offset(-1, 0);
             // The list is kept in the same order as the sheet rows, so later inserts find the
             // correct neighbour node.
             GlobalVars.PersonsLinkedList2.AddBefore(node, person);
             // Values come from the sheet-1 cells rather than the ID field, so the cell receives
             // the same raw value sheet 1 holds.
             person.IdRange.Value2 = Person1.IdRange.Value2;
-            person.NameRane.Value2 = Person1.NameRane.Value2;
-            person.LastNameRane.Value2 = Person1.LastNameRane.Value2;
+            person.NameRange.Value2 = Person1.NameRange.Value2;
+            person.LastNameRange.Value2 = Person1.LastNameRange.Value2;
         }
 
         private void addAfter(Person Person1, LinkedListNode<Person> node)
@@ -146,12 +146,12 @@ namespace LinkedListTest2
             Person person = new Person();
             person.ID = Person1.ID;
             person.IdRange = node.Value.IdRange.get_Offset(1, 0);
-            person.NameRane = node.Value.NameRane.get_Offset(1, 0);
-            person.LastNameRane = node.Value.LastNameRane.get_Offset(1, 0);
+            person.NameRange = node.Value.NameRange.get_Offset(1, 0);
+            person.LastNameRange = node.Value.LastNameRange.get_Offset(1, 0);
             GlobalVars.PersonsLinkedList2.AddAfter(node, person);
             person.IdRange.Value2 = Person1.IdRange.Value2;
-            person.NameRane.Value2 = Person1.NameRane.Value2;
-            person.LastNameRane.Value2 = Person1.LastNameRane.Value2;
+            person.NameRange.Value2 = Person1.NameRange.Value2;
+            person.LastNameRange.Value2 = Person1.LastNameRange.Value2;
         }
 
         private void Update(Person Person1, LinkedListNode<Person> node)
@@ -159,8 +159,8 @@ namespace LinkedListTest2
             // Overwrites the matching row's three cells in place, and no row is added.
             node.Value.ID=Person1.ID;
             node.Value.IdRange.Value2 = Person1.IdRange.Value2;
-            node.Value.NameRane.Value2 = Person1.NameRane.Value2;
-            node.Value.LastNameRane.Value2 = Person1.LastNameRane.Value2;
+            node.Value.NameRange.Value2 = Person1.NameRange.Value2;
+            node.Value.LastNameRange.Value2 = Person1.LastNameRange.Value2;
         }
 
         private void ThisWorkbook_Shutdown()
