@@ -80,11 +80,11 @@ namespace LinkedListTest2
         /// </summary>
         private void insertItems()
         {
-            LinkedListNode<Person> Person1 = GlobalVars.PersonsLinkedList1.First;
-            while (Person1 != null)
+            LinkedListNode<Person> node1 = GlobalVars.PersonsLinkedList1.First;
+            while (node1 != null)
             {
                 LinkedListNode<Person> node = GlobalVars.PersonsLinkedList2.First;
-                Person person1 = Person1.Value;
+                Person person1 = node1.Value;
                 // An empty sheet 2 gets its first data row as a node with person1's ID, which the
                 // update below fills.
                 if (node == null)
@@ -114,7 +114,7 @@ namespace LinkedListTest2
                     else if(person1.ID<person2.ID)
                         addBefore(person1, node);
                 }
-                Person1 = Person1.Next;
+                node1 = node1.Next;
             }
         }
 
