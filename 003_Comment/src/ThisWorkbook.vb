@@ -150,7 +150,7 @@ Public NotInheritable Class ThisWorkbook
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Tools.Office.ProgrammingModel.dll", "12.0.0.0")> _
     Protected Overrides Sub OnShutdown()
         ' The pane is disposed before base shutdown, while the host it belongs to still exists.
-        DirectCast(Me.ActionsPane, Global.System.IDisposable).Dispose()
+        Me.ActionsPane.Dispose()
         MyBase.OnShutdown()
     End Sub
 

@@ -162,7 +162,7 @@ namespace LinkedListTest2 {
         [global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Tools.Office.ProgrammingModel.dll", "12.0.0.0")]
         [DebuggerNonUserCodeAttribute()]
         protected override void OnShutdown() {
-            ((System.IDisposable)(this.ActionsPane)).Dispose();
+            this.ActionsPane.Dispose();
             base.OnShutdown();
         }
     }
