@@ -46,7 +46,7 @@ Public NotInheritable Class ThisWorkbook
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Tools.Office.ProgrammingModel.dll", "12.0.0.0"), _
      Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Never)> _
     Protected Overrides Sub FinishInitialization()
-        ' OnStartup raises Startup, which runs ThisWorkbook_Startup and so TestCommnetAutoShape
+        ' OnStartup raises Startup, which runs ThisWorkbook_Startup and so TestCommentAutoShape
         ' once initialization is done.
         Me.OnStartup()
     End Sub
@@ -155,7 +155,7 @@ Public NotInheritable Class ThisWorkbook
     End Sub
 
     Private Sub ThisWorkbook_Startup() Handles Me.Startup
-        TestCommnetAutoShape()
+        TestCommentAutoShape()
     End Sub
 
     Private Sub ThisWorkbook_Shutdown() Handles Me.Shutdown
@@ -251,7 +251,7 @@ Public NotInheritable Class ThisWorkbook
     ''' Runs at startup. Adds a note to each cell from B1 down, gives each a different outline and
     ''' writes the resulting shape name into the cell.
     ''' </summary>
-    Private Sub TestCommnetAutoShape()
+    Private Sub TestCommentAutoShape()
         Dim Wb As Excel.Workbook
         Dim Ws As Excel.Worksheet
         Dim Rng As Excel.Range
