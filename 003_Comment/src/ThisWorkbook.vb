@@ -69,10 +69,10 @@ Public NotInheritable Class ThisWorkbook
         ' With no data host there is nothing to restore. With one, data is filled only once its
         ' cache has been initialized.
         If (Me.DataHost Is Nothing) Then
-        Else
-            If Me.DataHost.IsCacheInitialized Then
-                Me.DataHost.FillCachedData(Me)
-            End If
+            Return
+        End If
+        If Me.DataHost.IsCacheInitialized Then
+            Me.DataHost.FillCachedData(Me)
         End If
     End Sub
 
@@ -194,7 +194,7 @@ Public NotInheritable Class ThisWorkbook
         With Rng.Comment.Shape
             .AutoShapeType = MsoAutoShapeType.msoShape16pointStar
             ' RGB packs red + green*256 + blue*65536, so (0, 200, 0) gives 200*256 = 51200.
-            .Fill.ForeColor.RGB = (RGB(0, 200, 0))
+            .Fill.ForeColor.RGB = RGB(0, 200, 0)
         End With
 
 
