@@ -105,28 +105,27 @@ Partial Public NotInheritable Class Sheet1
         ' Events are off while the totals are written so that those writes do not fire Change
         ' again and recurse. Target is never read, so any edit recomputes every row.
         Me.Application.EnableEvents = False
-        Dim idRange, textRange, saghirRange, vasitRange, kabirRange As Range
+        Dim textRange, kabirRange, saghirRange, vasitRange As Range
 
         ' The list starts at row 3. Each pass moves all the cursors down one row together, so the
         ' columns stay aligned.
-        idRange = Globals.Sheet1.Range("A3")
-        textRange = Globals.Sheet1.Range("B3")
+        textRange = Globals.Sheet1.Range("A3")
+        kabirRange = Globals.Sheet1.Range("B3")
         saghirRange = Globals.Sheet1.Range("C3")
         vasitRange = Globals.Sheet1.Range("D3")
-        kabirRange = Globals.Sheet1.Range("E3")
 
         ' The loop stops at the first blank or whitespace-only entry in column A, because a
         ' trimmed empty string equals Nothing in a VB string comparison. Rows below a gap are left
         ' untouched.
         Try
-            While Trim(idRange.Value2) <> Nothing
+            While Trim(textRange.Value2) <> Nothing
                 ' Column B gets the kabir total, column C the saghir total and column D the vasit
                 ' total, all stored as text.
-                textRange.Value2 = getAbjadCode(idRange.Value2, abjadType.kabir).ToString()
-                saghirRange.Value2 = getAbjadCode(idRange.Value2, abjadType.saghir).ToString()
-                vasitRange.Value2 = getAbjadCode(idRange.Value2, abjadType.vasit).ToString()
-                idRange = idRange.Offset(1, 0)
+                kabirRange.Value2 = getAbjadCode(textRange.Value2, abjadType.kabir).ToString()
+                saghirRange.Value2 = getAbjadCode(textRange.Value2, abjadType.saghir).ToString()
+                vasitRange.Value2 = getAbjadCode(textRange.Value2, abjadType.vasit).ToString()
                 textRange = textRange.Offset(1, 0)
+                kabirRange = kabirRange.Offset(1, 0)
                 saghirRange = saghirRange.Offset(1, 0)
                 vasitRange = vasitRange.Offset(1, 0)
             End While
