@@ -6,9 +6,9 @@ namespace LinkedListTest2 {
     using Microsoft.Office.Tools.Excel;
     
     
-        [global::Microsoft.VisualStudio.Tools.Applications.Runtime.StartupObjectAttribute(0)]
+    [global::Microsoft.VisualStudio.Tools.Applications.Runtime.StartupObjectAttribute(0)]
     [global::System.Security.Permissions.PermissionSetAttribute(global::System.Security.Permissions.SecurityAction.Demand, Name="FullTrust")]
-        public sealed partial class ThisWorkbook : Microsoft.Office.Tools.Excel.WorkbookBase {
+    public sealed partial class ThisWorkbook : Microsoft.Office.Tools.Excel.WorkbookBase {
         
         private Microsoft.Office.Tools.ActionsPane _ActionsPane;
         
